@@ -5,8 +5,8 @@
         SelectCommand="SELECT [Tag_ID], [Tag_Name] FROM [Tags] ORDER BY [Tag_Name]" />
     <asp:GridView ID="GridView1" runat="server" AutoGenerateColumns="False" DataSourceID="SqlDataSource1" EmptyDataText="No dabka carries this tag yet.">
         <Columns>
-            <asp:HyperLinkField DataTextField="Dabka_Name" DataNavigateUrlFields="ID" DataNavigateUrlFormatString="Dabka_Detail.aspx?ID={0}" HeaderText="Dabka" />
-            <asp:BoundField DataField="Dabka_Country" HeaderText="Country" />
+            <asp:TemplateField HeaderText="Dabka"><ItemTemplate><a href="Dabka_Detail.aspx?ID=<%# Eval("ID") %>"><%# Eval("Dabka_Name") %></a></ItemTemplate></asp:TemplateField>
+            <asp:TemplateField HeaderText="Country"><ItemTemplate><%# Eval("Dabka_Country") %></ItemTemplate></asp:TemplateField>
         </Columns>
     </asp:GridView>
     <asp:SqlDataSource ID="SqlDataSource1" runat="server" ConnectionString="<%$ ConnectionStrings:ConnectionString %>" ProviderName="<%$ ConnectionStrings:ConnectionString.ProviderName %>"
