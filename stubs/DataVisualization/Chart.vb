@@ -1,7 +1,6 @@
 ' Stand-in for the ASP.NET Chart control (System.Web.DataVisualization), which Mono does not have.
 ' It binds through DataSourceID like the real one and draws each series' points (label and
 ' value) as plain HTML bars in place of an image.
-Imports System.Collections.Generic
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 

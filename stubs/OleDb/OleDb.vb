@@ -1,7 +1,6 @@
 ' Stand-in for the Jet OLE DB provider (System.Data.OleDb), which Mono does not implement and
 ' which has no Jet engine here. It keeps the pages' OleDb calls and hands their Access SQL to
 ' SQLite through Mono.Data.Sqlite. Only the members the pages call are here.
-Imports System.Data
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
