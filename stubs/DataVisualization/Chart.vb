@@ -8,30 +8,19 @@ Imports System.Web.UI.WebControls
 Public Class Chart
     Inherits DataBoundControl
 
-    Private ReadOnly _series As New List(Of Series)
-    Private ReadOnly _chartAreas As New List(Of ChartArea)
+    <PersistenceMode(PersistenceMode.InnerProperty)>
+    Public ReadOnly Property Series As New List(Of Series)
 
     <PersistenceMode(PersistenceMode.InnerProperty)>
-    Public ReadOnly Property Series As List(Of Series)
-        Get
-            Return _series
-        End Get
-    End Property
-
-    <PersistenceMode(PersistenceMode.InnerProperty)>
-    Public ReadOnly Property ChartAreas As List(Of ChartArea)
-        Get
-            Return _chartAreas
-        End Get
-    End Property
+    Public ReadOnly Property ChartAreas As New List(Of ChartArea)
 
     Protected Overrides Sub PerformDataBinding(data As IEnumerable)
-        For Each s As Series In _series
+        For Each s As Series In Series
             s.Points.Clear()
         Next
         If data Is Nothing Then Return
         For Each row As Object In data
-            For Each s As Series In _series
+            For Each s As Series In Series
                 s.Points.Add(New KeyValuePair(Of String, Double)(
                     Convert.ToString(DataBinder.Eval(row, s.XValueMember)),
                     Convert.ToDouble(DataBinder.Eval(row, s.YValueMembers))))
@@ -46,7 +35,7 @@ Public Class Chart
     End Property
 
     Protected Overrides Sub RenderContents(writer As HtmlTextWriter)
-        For Each s As Series In _series
+        For Each s As Series In Series
             Dim top As Double = 1
             For Each p As KeyValuePair(Of String, Double) In s.Points
                 top = Math.Max(top, p.Value)
