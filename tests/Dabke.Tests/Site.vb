@@ -88,8 +88,9 @@ Public Class Browser
         Dim form As New MultipartFormDataContent()
         Dim given As New HashSet(Of String)
         For Each f In fields
-            given.Add(FieldName(f.Name))
-            form.Add(New StringContent(f.Value), FieldName(f.Name))
+            Dim name As String = FieldName(f.Name)
+            given.Add(name)
+            form.Add(New StringContent(f.Value), name)
         Next
         For Each m As Match In Regex.Matches(Html, "<input type=""hidden"" name=""([^""]+)""[^>]*value=""([^""]*)""")
             If Not given.Contains(m.Groups(1).Value) Then form.Add(New StringContent(WebUtility.HtmlDecode(m.Groups(2).Value)), m.Groups(1).Value)
