@@ -25,9 +25,9 @@ Public Class Dabka_Detail
             Z.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
             Dim X As OleDbDataReader = Z.ExecuteReader
             X.Read()
-            TB_Title.Text = "Re : " & X.GetValue(0)
+            If Not IsPostBack Then TB_Title.Text = "Re : " & X.GetValue(0)
         Catch ex As Exception
-            TB_Title.Text = ""
+            If Not IsPostBack Then TB_Title.Text = ""
 
         End Try
         ' Likes btn sec
@@ -58,7 +58,7 @@ Public Class Dabka_Detail
 
 
         'View sec
-        If User.Identity.Name <> "" Then
+        If User.Identity.Name <> "" And Not IsPostBack Then
 
             Try
                 Dim sqlQuery As String = "INSERT INTO DabkaViewed(Dabka_fkID, UserName, view_date) VALUES(@f1,@f2,Now())"
@@ -75,6 +75,9 @@ Public Class Dabka_Detail
             End Try
 
         End If
+
+        oleDbConn.Close()
+        oleDbConn.Dispose()
 
     End Sub
 
@@ -134,10 +137,11 @@ Public Class Dabka_Detail
 
         If TextBox1.Text = "" Then
             ' no new text inserted
+            oleDbConn.Close()
         Else
 
 
-            Dim p As String() = TextBox1.Text.Split(","c)
+            Dim p As String() = Array.ConvertAll(TextBox1.Text.Split(","c), Function(w) w.Trim())
             For Each strWord As String In p
                 Dim r As OleDbDataReader
                 Dim tagId As Double
@@ -162,7 +166,8 @@ Public Class Dabka_Detail
                     cmdIns2.ExecuteNonQuery()
 
                     ' retrieving newly created a id
-                    Dim C As New OleDbCommand("SELECT TOP 1 Tag_ID FROM Tags ORDER BY Tag_ID DESC", oleDbConn)
+                    Dim C As New OleDbCommand("SELECT TOP 1 Tag_ID FROM Tags WHERE Tag_Name=@f1 ORDER BY Tag_ID DESC", oleDbConn)
+                    C.Parameters.AddWithValue("@f1", strWord)
                     Dim r2 As OleDbDataReader = C.ExecuteReader
                     r2.Read()
 
@@ -182,7 +187,7 @@ Public Class Dabka_Detail
 
             Next
 
-
+            oleDbConn.Close()
             Response.Redirect("SearchByTag.aspx")
 
             ' New tag, create a new tag row then current row will save its id
@@ -211,6 +216,11 @@ Public Class Dabka_Detail
         cmdIns2.Parameters.AddWithValue("@f3", Rating1.CurrentRating)
 
         cmdIns2.ExecuteNonQuery()
+
+        oleDbConn.Close()
+        cmdIns.Dispose()
+        cmdIns2.Dispose()
+        oleDbConn.Dispose()
 
         lbl_Rating.Text = "Thank you for rating !!"
 

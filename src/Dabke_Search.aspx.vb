@@ -16,7 +16,8 @@ Public Class Dabke_Search
         Next
         GridView1.DataBind()
 
-        'insert search phrase in table
+        'insert search phrase in table, once per search (a postback only redirects)
+        If IsPostBack Then Return
         Dim Un As String
 
         If User.Identity.Name <> "" Then
@@ -30,22 +31,23 @@ Public Class Dabke_Search
         Dim oleDbConn As OleDbConnection = New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("ConnectionString").ConnectionString)
         Dim cmdIns As OleDbCommand = New OleDbCommand(sqlQuery, oleDbConn)
 
-        cmdIns.Parameters.AddWithValue("@f1", Request.QueryString("S"))
+        cmdIns.Parameters.AddWithValue("@f1", If(Request.QueryString("S"), ""))
         cmdIns.Parameters.AddWithValue("@f2", Un)
         ' Insert the params in table
 
         oleDbConn.Open()
-
-        cmdIns.ExecuteNonQuery()
-
-        oleDbConn.Close()
-        cmdIns.Dispose()
-        oleDbConn.Dispose()
+        Try
+            cmdIns.ExecuteNonQuery()
+        Finally
+            oleDbConn.Close()
+            cmdIns.Dispose()
+            oleDbConn.Dispose()
+        End Try
     End Sub
 
     Protected Sub Btn_Search_Click(sender As Object, e As EventArgs) Handles Btn_Search.Click
 
-        Response.Redirect("~/Dabke_Search.aspx?S=" & TB_Search.Text)
+        Response.Redirect("~/Dabke_Search.aspx?S=" & Server.UrlEncode(TB_Search.Text))
 
     End Sub
 End Class

@@ -87,6 +87,7 @@ Public Class EditProfile
             cn.Dispose()
             Response.Redirect("Profile.aspx?UserName=" & User.Identity.Name)
         Catch ex As Exception
+            cn.Close()
             lbl_Message.Visible = True
             lbl_Message.Text = "Profile was not updated please check your data"
         End Try

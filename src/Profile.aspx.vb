@@ -35,10 +35,13 @@ Public Class Profile
         DabkaCommand.Parameters.AddWithValue("@f1", User.Identity.Name)
         DabkaCommand.Parameters.AddWithValue("@f2", Request.QueryString("UserName"))
         DabkaConnection.Open()
-        DabkaCommand.ExecuteNonQuery()
-        DabkaConnection.Close()
-        DabkaCommand.Dispose()
-        DabkaConnection.Dispose()
+        Try
+            DabkaCommand.ExecuteNonQuery()
+        Finally
+            DabkaConnection.Close()
+            DabkaCommand.Dispose()
+            DabkaConnection.Dispose()
+        End Try
         ' Redirect ends the response, so cleanup must come before it.
         Response.Redirect("FriendshipRequest.aspx")
 

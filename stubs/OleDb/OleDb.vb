@@ -74,17 +74,26 @@ Public Class OleDbCommand
     End Property
 
     Public Function ExecuteNonQuery() As Integer
+        CheckValues()
         Return Inner.ExecuteNonQuery()
     End Function
 
     ''' <summary>Reads every row at once, so that the connection is free for further commands, as under Jet.</summary>
     Public Function ExecuteReader() As OleDbDataReader
+        CheckValues()
         Dim table As New DataTable()
         Using reader As SqliteDataReader = Inner.ExecuteReader()
             table.Load(reader)
         End Using
         Return New OleDbDataReader(table.CreateDataReader())
     End Function
+
+    ''' <summary>As under OLE DB, a parameter given Nothing as its value fails the command.</summary>
+    Private Sub CheckValues()
+        For Each p As SqliteParameter In Inner.Parameters
+            If p.Value Is Nothing Then Throw New InvalidOperationException("Parameter " & p.ParameterName & " has no default value.")
+        Next
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Inner.Dispose()

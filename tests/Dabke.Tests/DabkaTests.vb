@@ -13,8 +13,9 @@ Public Class DabkaTests
         Assert.Contains("Shamaliyya", b.Html)
         Assert.Contains("value=""Re : Shamaliyya""", b.Html)
         Assert.Equal("1", Site.Sql("SELECT COUNT(*) FROM DabkaViewed WHERE Dabka_fkID = 1 AND UserName = 'omar'"))
-        b.Post({("TB_Title", "Re : Shamaliyya"), ("TB_Text", "Such strong steps")}, "btn_Submit")
+        b.Post({("TB_Title", "Northern steps"), ("TB_Text", "Such strong steps")}, "btn_Submit")
         Assert.Equal("/Dabka_Detail.aspx", b.Url.AbsolutePath)
+        Assert.Equal("Northern steps", Site.Sql("SELECT C_Title FROM Dabka_Comments WHERE C_Writer = 'omar'"))
         Assert.Matches("Such strong steps.*omar", b.Html)
     End Sub
 

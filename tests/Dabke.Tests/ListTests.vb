@@ -11,6 +11,7 @@ Public Class ListTests
     <Fact>
     Public Sub SearchByCountryFindsTheDabkaAndLogsThePhrase()
         Dim b As New Browser(Site)
+        Assert.Contains(">Sahja</a>", b.Get("Dabke_Search.aspx"))
         b.Get("Dabke_Search.aspx?S=Jordan")
         Assert.Contains("href=""Dabka_Detail.aspx?ID=2"">Karradiyya</a>", b.Html)
         Assert.DoesNotContain("Sahja", b.Html)
@@ -29,7 +30,7 @@ Public Class ListTests
         b.Post({("Rating1", "3")}, "btn_Rate")
         b.Get("Dabke_Search.aspx?S=chartedphrase")
         b.Get("Dabke_Statistics.aspx")
-        Assert.Equal("3", Figure(b.Html, "Views per dabka", "Charted"))
+        Assert.Equal("1", Figure(b.Html, "Views per dabka", "Charted"))
         Assert.Equal("1", Figure(b.Html, "Likes per dabka", "Charted"))
         Assert.Equal("3", Figure(b.Html, "Average rate per dabka", "Charted"))
         Assert.Equal("1", Figure(b.Html, "Searches per phrase", "chartedphrase"))
