@@ -21,11 +21,11 @@ Public Class Dabka_Detail
             oleDbConn.Open()
 
 
-            Dim Z As New OleDbCommand("SELECT Dabka_Name FROM Dabka Where ID=@F1", oleDbConn)
-            Z.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
-            Dim X As OleDbDataReader = Z.ExecuteReader
-            X.Read()
-            If Not IsPostBack Then TB_Title.Text = "Re : " & X.GetValue(0)
+            Dim cmdName As New OleDbCommand("SELECT Dabka_Name FROM Dabka Where ID=@F1", oleDbConn)
+            cmdName.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
+            Dim nameReader As OleDbDataReader = cmdName.ExecuteReader
+            nameReader.Read()
+            If Not IsPostBack Then TB_Title.Text = "Re : " & nameReader.GetValue(0)
         Catch ex As Exception
             If Not IsPostBack Then TB_Title.Text = ""
 
@@ -33,14 +33,14 @@ Public Class Dabka_Detail
         ' Likes btn sec
         Try
 
-            Dim U As New OleDbCommand("SELECT 'OK' FROM Dabka_Likes Where Dabka_fkID=@f1 and Username = @f2", oleDbConn)
-            U.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
-            U.Parameters.AddWithValue("@f2", User.Identity.Name)
+            Dim cmdLike As New OleDbCommand("SELECT 'OK' FROM Dabka_Likes Where Dabka_fkID=@f1 and Username = @f2", oleDbConn)
+            cmdLike.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
+            cmdLike.Parameters.AddWithValue("@f2", User.Identity.Name)
             If oleDbConn.State <> ConnectionState.Open Then oleDbConn.Open()
-            Dim Uu As OleDbDataReader = U.ExecuteReader
-            Uu.Read()
+            Dim likeReader As OleDbDataReader = cmdLike.ExecuteReader
+            likeReader.Read()
 
-            If Uu.GetValue(0) <> "" Then
+            If likeReader.GetValue(0) <> "" Then
 
                 img_Like.Visible = True
                 Btn_like.Visible = False
@@ -141,14 +141,14 @@ Public Class Dabka_Detail
         Else
 
 
-            Dim p As String() = Array.ConvertAll(TextBox1.Text.Split(","c), Function(w) w.Trim())
-            For Each strWord As String In p
+            Dim words As String() = Array.ConvertAll(TextBox1.Text.Split(","c), Function(w) w.Trim())
+            For Each strWord As String In words
                 Dim r As OleDbDataReader
                 Dim tagId As Double
                 Try
-                    Dim S As New OleDbCommand("SELECT Tag_ID FROM Tags Where Tag_Name=@F1", oleDbConn)
-                    S.Parameters.AddWithValue("@f1", strWord)
-                    r = S.ExecuteReader
+                    Dim cmdTag As New OleDbCommand("SELECT Tag_ID FROM Tags Where Tag_Name=@F1", oleDbConn)
+                    cmdTag.Parameters.AddWithValue("@f1", strWord)
+                    r = cmdTag.ExecuteReader
                     r.Read()
                     tagId = r.GetValue(0)
                 Catch ex As Exception
@@ -166,9 +166,9 @@ Public Class Dabka_Detail
                     cmdIns2.ExecuteNonQuery()
 
                     ' retrieving newly created a id
-                    Dim C As New OleDbCommand("SELECT TOP 1 Tag_ID FROM Tags WHERE Tag_Name=@f1 ORDER BY Tag_ID DESC", oleDbConn)
-                    C.Parameters.AddWithValue("@f1", strWord)
-                    Dim r2 As OleDbDataReader = C.ExecuteReader
+                    Dim cmdNewTag As New OleDbCommand("SELECT TOP 1 Tag_ID FROM Tags WHERE Tag_Name=@f1 ORDER BY Tag_ID DESC", oleDbConn)
+                    cmdNewTag.Parameters.AddWithValue("@f1", strWord)
+                    Dim r2 As OleDbDataReader = cmdNewTag.ExecuteReader
                     r2.Read()
 
                     tagId = r2.GetValue(0)
